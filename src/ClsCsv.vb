@@ -88,13 +88,12 @@ Public Class ClsCsv
                 For y As Integer = 0 To tempDgv.Columns.Count - 1
                     Select Case y
                         Case 0
-                            ' An empty cell has Value Nothing, so ToString fails and the error
-                            ' message is returned before any file is written.
-                            sb.Append("""" + tempDgv.Rows(i).Cells(y).Value.ToString + """")
+                            ' An empty cell has Value Nothing, which Convert.ToString writes as "".
+                            sb.Append("""" + Convert.ToString(tempDgv.Rows(i).Cells(y).Value) + """")
                         Case tempDgv.Columns.Count - 1
-                            sb.Append(",""" + tempDgv.Rows(i).Cells(y).Value.ToString + """" + vbCrLf)
+                            sb.Append(",""" + Convert.ToString(tempDgv.Rows(i).Cells(y).Value) + """" + vbCrLf)
                         Case Else
-                            sb.Append(",""" + tempDgv.Rows(i).Cells(y).Value.ToString + """")
+                            sb.Append(",""" + Convert.ToString(tempDgv.Rows(i).Cells(y).Value) + """")
                     End Select
                 Next
             Next
@@ -168,7 +167,7 @@ Public Class ClsCsv
     Public Shared Function getFileCount(ByVal strTargetDir As String) As ULong
         getFileCount = 0
         ' Counts files in all subfolders. A missing folder throws, because there is no Try here.
-        For Each sPath As String In System.IO.Directory.GetFiles(strTargetDir, "*", SearchOption.AllDirectories)
+        For Each sPath As String In System.IO.Directory.GetFiles(strTargetDir, "*", System.IO.SearchOption.AllDirectories)
             getFileCount += 1
         Next
     End Function

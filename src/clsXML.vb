@@ -48,11 +48,11 @@ Public Class clsXML
             End If
 
             Dim xs As XmlSerializer = New XmlSerializer(GetType(clsXML))
-            Dim fs As FileStream = New FileStream(fileName, FileMode.Open)
-            Dim obj As clsXML = DirectCast(xs.Deserialize(fs), clsXML)
-            OpenPathValue = obj.OpenPath
-            SavePathValue = obj.SavePath
-            fs.Close()
+            Using fs As FileStream = New FileStream(fileName, FileMode.Open)
+                Dim obj As clsXML = DirectCast(xs.Deserialize(fs), clsXML)
+                OpenPathValue = obj.OpenPath
+                SavePathValue = obj.SavePath
+            End Using
 
         Catch ex As Exception
             ' On failure, the current property values are left unchanged.
@@ -68,8 +68,9 @@ Public Class clsXML
             End If
 
             Dim xs As XmlSerializer = New XmlSerializer(GetType(clsXML))
-            ' FileMode.Create replaces any existing file.
-            Dim fs As FileStream = New FileStream(fileName, FileMode.Create)
+            ' Any existing file is emptied only once the open is granted, so a refused open leaves it as it was.
+            Dim fs As FileStream = New FileStream(fileName, FileMode.OpenOrCreate)
+            fs.SetLength(0)
             xs.Serialize(fs, Me)
             fs.Close()
 
