@@ -1,5 +1,5 @@
-' One test a job of MS3390tool, through Form1's own grid, ClsCsv and clsXML. Tests that use
-' conf.xml beside the program run one at a time, as does the whole assembly.
+' One test a job of MS3390tool, through Form1's own grid, ClsCsv and clsXML. Some tests use
+' conf.xml beside the program, so the whole assembly runs one test at a time.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 Public Class JobTests
