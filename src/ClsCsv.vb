@@ -16,8 +16,8 @@ Public Class ClsCsv
     Public Shared Function readCsvToGrid(ByVal tempDgv As DataGridView, ByVal strFileName As String) As Boolean
         readCsvToGrid = True
 
+        Dim oParser As TextFieldParser = Nothing
         Try
-            Dim oParser As TextFieldParser
             ' 読み込みはシフトJISで行う
             oParser = New TextFieldParser(strFileName, Encoding.GetEncoding(932))
             oParser.TextFieldType = FieldType.Delimited
@@ -42,6 +42,7 @@ Public Class ClsCsv
         Catch ex As Exception
             ' Any failure, such as a missing file or a malformed line, returns False, and rows
             ' added before it stay in the grid.
+            If oParser IsNot Nothing Then oParser.Close()
             readCsvToGrid = False
 
         End Try
@@ -98,13 +99,13 @@ Public Class ClsCsv
                 Next
             Next
             ' False overwrites any existing file. The output is written in Shift_JIS.
-            Dim sw As New StreamWriter( _
+            Using sw As New StreamWriter( _
                 strFilePath, _
                 False, _
                 System.Text.Encoding.GetEncoding(932))
 
             sw.Write(sb.ToString())
-            sw.Dispose()
+            End Using
 
             Return "保存が完了しました。"
         Catch ex As Exception

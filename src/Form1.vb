@@ -136,6 +136,8 @@ Public Class Form1
             ' strRtn is still empty here, so the caller's path box is cleared, and the Cancel
             ' result makes the caller stop before using it.
             Return strRtn
+        Finally
+            openFileDialog1.Dispose()
         End Try
 
     End Function
@@ -148,7 +150,7 @@ Public Class Form1
         Dim strRtn As String = ""
 
         Try
-            Dim sfd As New SaveFileDialog()
+            Using sfd As New SaveFileDialog()
 
             '初期表示するディレクトリの設定
             If (strBeforePath = "") Then
@@ -193,12 +195,15 @@ Public Class Form1
             End If
 
             Return strRtn
+            End Using
 
         Catch ex As Exception
             iDlgRtn = Windows.Forms.DialogResult.Cancel
             MessageBox.Show(ex.Message)
             ' As in the open dialog, an empty path is returned and the caller stops on Cancel.
             Return strRtn
+        Finally
+            saveFileDialog1.Dispose()
         End Try
 
     End Function
