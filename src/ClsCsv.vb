@@ -104,7 +104,7 @@ Public Class ClsCsv
                 False, _
                 System.Text.Encoding.GetEncoding(932))
 
-            sw.Write(sb.ToString())
+                sw.Write(sb.ToString())
             End Using
 
             Return "保存が完了しました。"

@@ -146,12 +146,10 @@ Public Class Form1
     ' ファイル保存ダイアログ
     '-----------------------------------------------------------
     Private Function selectSaveFileDialog(ByVal strBeforePath As String, ByRef iDlgRtn As DialogResult) As String
-        Dim saveFileDialog1 As New SaveFileDialog()
+        Dim sfd As New SaveFileDialog()
         Dim strRtn As String = ""
 
         Try
-            Using sfd As New SaveFileDialog()
-
             '初期表示するディレクトリの設定
             If (strBeforePath = "") Then
                 sfd.InitialDirectory = "C:\"
@@ -195,7 +193,6 @@ Public Class Form1
             End If
 
             Return strRtn
-            End Using
 
         Catch ex As Exception
             iDlgRtn = Windows.Forms.DialogResult.Cancel
@@ -203,7 +200,7 @@ Public Class Form1
             ' As in the open dialog, an empty path is returned and the caller stops on Cancel.
             Return strRtn
         Finally
-            saveFileDialog1.Dispose()
+            sfd.Dispose()
         End Try
 
     End Function
